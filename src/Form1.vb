@@ -1085,9 +1085,10 @@ ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
         myLeft = GetPrivateProfileInt("Form1Point", "Xpos", 0, iniFileName)
         myTop = GetPrivateProfileInt("Form1Point", "Ypos", 0, iniFileName)
         '終了時のフォームの大きさを復元します
-        myWidth = GetPrivateProfileInt("Form1Size", "Width", 0, iniFileName)
-        myHeight = GetPrivateProfileInt("Form1Size", "Height", 0, iniFileName)
-        ' On a first run every key reads 0. MinimumSize keeps the form at least 590 × 788.
+        myWidth = GetPrivateProfileInt("Form1Size", "Width", Me.Width, iniFileName)
+        myHeight = GetPrivateProfileInt("Form1Size", "Height", Me.Height, iniFileName)
+        ' On a first run the position reads 0 and the size keeps the designed one, since Mono
+        ' does not hold the form to MinimumSize (590 × 788) when a size of 0 is set.
         Me.Left = myLeft
         Me.Top = myTop
         Me.Width = myWidth

@@ -1,0 +1,60 @@
+Imports System.IO
+
+''' <summary>J1 and J2: the window restores and saves its settings in ANTcont.ini.</summary>
+Public Class SettingsTests
+
+    <Fact>
+    Public Sub StartRestoresSavedSettings()
+        Dim form = Open("[ComPort]" & vbCrLf & "Speed=19200" & vbCrLf &
+                        "[Analysis]" & vbCrLf & "Width(KHz)=250" & vbCrLf & "Div.Number=50" & vbCrLf &
+                        "CenterFreq(KHz)=7030" & vbCrLf & "AutoFreqGet(1:checkd)=1" & vbCrLf &
+                        "LineSigView(1:checkd)=1" & vbCrLf & "Sm_PosiVal=218" & vbCrLf & "Sm_MoveVal=300" & vbCrLf &
+                        "[Ci-V_AdrCmd]" & vbCrLf & "RadioAdr=94" & vbCrLf & "My_Adr=E0" & vbCrLf &
+                        "ContAdr=D1" & vbCrLf & "ContCmd=BA" & vbCrLf & "SmCmd=BB" & vbCrLf & "SmAdr=D3" & vbCrLf)
+        Try
+            Assert.Equal("19200bps", Ctl(form, "cmbBaudRate").Text)
+            Assert.Equal("±250KHz", Ctl(form, "CmbFreqWidth").Text)
+            Assert.Equal("50", Ctl(form, "CmbDivNumb").Text)
+            Assert.Equal("7030", Ctl(form, "CenterFreqBox").Text)
+            Assert.True(CType(Ctl(form, "CheckAutoF"), CheckBox).Checked)
+            Assert.True(CType(Ctl(form, "CheckView"), CheckBox).Checked)
+            Assert.Equal("218", Ctl(form, "SmPosiBox").Text)
+            Assert.Equal("300", Ctl(form, "SmMoveBox").Text)
+            Assert.Equal({"94", "E0", "D1", "BA", "BB", "D3"},
+                         {"RadioAdr", "MyAdr", "ContAdr", "ContCmd", "SmCmd", "SmAdr"}.Select(Function(n) Ctl(form, n).Text).ToArray())
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub StartWithoutIniFallsBackToDefaults()
+        Dim form = Open(Nothing)
+        Try
+            Assert.Equal("9600bps", Ctl(form, "cmbBaudRate").Text)
+            Assert.Equal("±1000KHz", Ctl(form, "CmbFreqWidth").Text)
+            Assert.Equal("100", Ctl(form, "CmbDivNumb").Text)
+            Assert.Equal({"7A", "E2", "E1", "AA", "AB", "E3"},
+                         {"RadioAdr", "MyAdr", "ContAdr", "ContCmd", "SmCmd", "SmAdr"}.Select(Function(n) Ctl(form, n).Text).ToArray())
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EndSavesChangedSettings()
+        Dim form = Open(Nothing)
+        CType(Ctl(form, "cmbBaudRate"), ComboBox).SelectedIndex = 3
+        CType(Ctl(form, "CmbFreqWidth"), ComboBox).SelectedIndex = 1
+        CType(Ctl(form, "CmbDivNumb"), ComboBox).SelectedIndex = 0
+        CType(Ctl(form, "CheckAutoF"), CheckBox).Checked = True
+        Click(form, "ExitButton")
+        Dim ini = File.ReadAllText(IniPath)
+        Assert.Contains("Speed=115200", ini)
+        Assert.Contains("Width(KHz)=250", ini)
+        Assert.Contains("Div.Number=50", ini)
+        Assert.Contains("AutoFreqGet(1:checkd)=1", ini)
+        Assert.Contains("ContAdr=E1", ini)
+    End Sub
+
+End Class
