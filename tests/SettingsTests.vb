@@ -12,16 +12,16 @@ Public Class SettingsTests
                         "[Ci-V_AdrCmd]" & vbCrLf & "RadioAdr=94" & vbCrLf & "My_Adr=E0" & vbCrLf &
                         "ContAdr=D1" & vbCrLf & "ContCmd=BA" & vbCrLf & "SmCmd=BB" & vbCrLf & "SmAdr=D3" & vbCrLf)
         Try
-            Assert.Equal("19200bps", Ctl(form, "cmbBaudRate").Text)
-            Assert.Equal("±250KHz", Ctl(form, "CmbFreqWidth").Text)
-            Assert.Equal("50", Ctl(form, "CmbDivNumb").Text)
-            Assert.Equal("7030", Ctl(form, "CenterFreqBox").Text)
-            Assert.True(CType(Ctl(form, "CheckAutoF"), CheckBox).Checked)
-            Assert.True(CType(Ctl(form, "CheckView"), CheckBox).Checked)
-            Assert.Equal("218", Ctl(form, "SmPosiBox").Text)
-            Assert.Equal("300", Ctl(form, "SmMoveBox").Text)
+            Assert.Equal("19200bps", Member(form, "cmbBaudRate").Text)
+            Assert.Equal("±250KHz", Member(form, "CmbFreqWidth").Text)
+            Assert.Equal("50", Member(form, "CmbDivNumb").Text)
+            Assert.Equal("7030", Member(form, "CenterFreqBox").Text)
+            Assert.True(Member(form, "CheckAutoF").Checked)
+            Assert.True(Member(form, "CheckView").Checked)
+            Assert.Equal("218", Member(form, "SmPosiBox").Text)
+            Assert.Equal("300", Member(form, "SmMoveBox").Text)
             Assert.Equal({"94", "E0", "D1", "BA", "BB", "D3"},
-                         {"RadioAdr", "MyAdr", "ContAdr", "ContCmd", "SmCmd", "SmAdr"}.Select(Function(n) Ctl(form, n).Text).ToArray())
+                         {"RadioAdr", "MyAdr", "ContAdr", "ContCmd", "SmCmd", "SmAdr"}.Select(Function(n) Member(form, n).Text).ToArray())
         Finally
             form.Dispose()
         End Try
@@ -31,11 +31,11 @@ Public Class SettingsTests
     Public Sub StartWithoutIniFallsBackToDefaults()
         Dim form = Open(Nothing)
         Try
-            Assert.Equal("9600bps", Ctl(form, "cmbBaudRate").Text)
-            Assert.Equal("±1000KHz", Ctl(form, "CmbFreqWidth").Text)
-            Assert.Equal("100", Ctl(form, "CmbDivNumb").Text)
+            Assert.Equal("9600bps", Member(form, "cmbBaudRate").Text)
+            Assert.Equal("±1000KHz", Member(form, "CmbFreqWidth").Text)
+            Assert.Equal("100", Member(form, "CmbDivNumb").Text)
             Assert.Equal({"7A", "E2", "E1", "AA", "AB", "E3"},
-                         {"RadioAdr", "MyAdr", "ContAdr", "ContCmd", "SmCmd", "SmAdr"}.Select(Function(n) Ctl(form, n).Text).ToArray())
+                         {"RadioAdr", "MyAdr", "ContAdr", "ContCmd", "SmCmd", "SmAdr"}.Select(Function(n) Member(form, n).Text).ToArray())
         Finally
             form.Dispose()
         End Try
@@ -44,10 +44,10 @@ Public Class SettingsTests
     <Fact>
     Public Sub EndSavesChangedSettings()
         Dim form = Open(Nothing)
-        CType(Ctl(form, "cmbBaudRate"), ComboBox).SelectedIndex = 3
-        CType(Ctl(form, "CmbFreqWidth"), ComboBox).SelectedIndex = 1
-        CType(Ctl(form, "CmbDivNumb"), ComboBox).SelectedIndex = 0
-        CType(Ctl(form, "CheckAutoF"), CheckBox).Checked = True
+        Member(form, "cmbBaudRate").SelectedIndex = 3
+        Member(form, "CmbFreqWidth").SelectedIndex = 1
+        Member(form, "CmbDivNumb").SelectedIndex = 0
+        Member(form, "CheckAutoF").Checked = True
         Click(form, "ExitButton")
         Dim ini = File.ReadAllText(IniPath)
         Assert.Contains("Speed=115200", ini)

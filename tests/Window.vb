@@ -1,13 +1,25 @@
 Imports System.IO
 Imports System.Reflection
+Imports System.Threading
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
 ''' Opens ANTcont's Form1 as the program does, with ANTcont.ini beside the program written from
-''' the given text (or removed), and reads its controls and fields.
+''' the given text (or removed), reads its controls and fields, and connects it to the CI-V bus
+''' stand-in.
 ''' </summary>
 Public Module Window
+
+    ''' <summary>The CI-V bus stand-in and the DataReceived stand-in, started as the host does.</summary>
+    Public ReadOnly Bus As CivBus.Device = StartBus()
+
+    Private Function StartBus() As CivBus.Device
+        Dim device As New CivBus.Device({})
+        device.Start()
+        CivBus.DataReceivedPump.Start()
+        Return device
+    End Function
 
     Public ReadOnly Property IniPath As String
         Get
@@ -27,16 +39,36 @@ Public Module Window
         Return form
     End Function
 
-    Public Function Ctl(form As Form, name As String) As Control
-        Return GetType(ANTcont.Form1).GetProperty(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form)
+    ''' <summary>Opens the window with the bus stand-in's link as its port, and connects.</summary>
+    Public Function Connected(Optional ini As String = "") As ANTcont.Form1
+        Dim form = Open("[ComPort]" & vbCrLf & "PortName=/dev/ttyUSB0" & vbCrLf & ini)
+        Click(form, "ConnectButton")
+        Return form
+    End Function
+
+    ''' <summary>A control or field of the form, by its name in the code.</summary>
+    Public Function Member(form As Form, name As String) As Object
+        Dim flags = BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim field = GetType(ANTcont.Form1).GetField(name, flags)
+        If field IsNot Nothing Then
+            Return field.GetValue(form)
+        End If
+        Return GetType(ANTcont.Form1).GetProperty(name, flags).GetValue(form)
     End Function
 
     Public Sub Click(form As Form, name As String)
-        CType(Ctl(form, name), Button).PerformClick()
+        Member(form, name).PerformClick()
     End Sub
 
-    Public Function Field(form As Form, name As String) As Object
-        Return GetType(ANTcont.Form1).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form)
+    ''' <summary>The frames that the bus stand-in receives while the action runs.</summary>
+    Public Function Sent(action As Action) As String()
+        Dim before = Bus.Received().Length
+        action()
+        For i = 1 To 50
+            Thread.Sleep(2)
+            Application.DoEvents()
+        Next
+        Return Bus.Received().Skip(before).ToArray()
     End Function
 
 End Module

@@ -1,0 +1,57 @@
+''' <summary>J3, J6, J7: the serial link to the bus stand-in, and the address boxes.</summary>
+Public Class LinkTests
+
+    <Fact>
+    Public Sub ConnectOpensAndDisconnectClosesThePort()
+        Dim form = Connected()
+        Try
+            Dim port = Member(form, "SerialPort1")
+            Assert.Equal("/dev/ttyUSB0", Member(form, "cmbPortName").Text)
+            Assert.True(port.IsOpen)
+            Assert.Equal(9600, port.BaudRate)
+            Assert.Equal(("Disconnect", Color.Yellow), (Member(form, "ConnectButton").Text, Member(form, "ConnectButton").BackColor))
+            Click(form, "ConnectButton")
+            Assert.False(port.IsOpen)
+            Assert.Equal(("Connect", Color.Aqua), (Member(form, "ConnectButton").Text, Member(form, "ConnectButton").BackColor))
+            Click(form, "ConnectButton")
+            Assert.True(port.IsOpen)
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ExtOpenAndCloseAreSentOnceEach()
+        Dim form = Connected()
+        Try
+            Assert.Equal({"FEFEE1E2AA02FD"}, Sent(Sub() Click(form, "OpenButton")))
+            Assert.Equal({"FEFEE1E2AA01FD"}, Sent(Sub() Click(form, "CloseButton")))
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub SearchAndPowerOffAreSentOnceEach()
+        Dim form = Connected()
+        Try
+            Assert.Equal({"FEFEE1E2AAF1FD"}, Sent(Sub() Click(form, "ButtonSearch")))
+            Assert.Equal({"FEFEE1E2AAF2FD"}, Sent(Sub() Click(form, "ButtonPoff")))
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub NonHexAddressIsSentAsZero()
+        Dim form = Connected()
+        Try
+            Member(form, "ContAdr").Text = "G1"
+            Assert.Equal({"FEFE00E2AA02FD"}, Sent(Sub() Click(form, "OpenButton")))
+            Assert.Equal("00", Member(form, "ContAdr").Text)
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
+
+End Class
