@@ -20,23 +20,15 @@ Public Class LinkTests
         End Try
     End Sub
 
-    <Fact>
-    Public Sub ExtOpenAndCloseAreSentOnceEach()
+    ''' <summary>J6 (EXT.Open, EXT.Close) and J7 (Search, P.off): each frame goes out once.</summary>
+    <Theory>
+    <InlineData("OpenButton", "02", "CloseButton", "01")>
+    <InlineData("ButtonSearch", "F1", "ButtonPoff", "F2")>
+    Public Sub ControllerCommandsAreSentOnceEach(first As String, firstSub As String, second As String, secondSub As String)
         Dim form = Connected()
         Try
-            Assert.Equal({"FEFEE1E2AA02FD"}, Sent(Sub() Click(form, "OpenButton")))
-            Assert.Equal({"FEFEE1E2AA01FD"}, Sent(Sub() Click(form, "CloseButton")))
-        Finally
-            form.Dispose()
-        End Try
-    End Sub
-
-    <Fact>
-    Public Sub SearchAndPowerOffAreSentOnceEach()
-        Dim form = Connected()
-        Try
-            Assert.Equal({"FEFEE1E2AAF1FD"}, Sent(Sub() Click(form, "ButtonSearch")))
-            Assert.Equal({"FEFEE1E2AAF2FD"}, Sent(Sub() Click(form, "ButtonPoff")))
+            Assert.Equal({"FEFEE1E2AA" & firstSub & "FD"}, Sent(Sub() Click(form, first)))
+            Assert.Equal({"FEFEE1E2AA" & secondSub & "FD"}, Sent(Sub() Click(form, second)))
         Finally
             form.Dispose()
         End Try
