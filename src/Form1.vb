@@ -361,6 +361,8 @@ ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
 
         FreqNow = FreqLow
         exi = 0
+        ' No reading of this sweep has come yet, so the first step waits for its own.
+        retex = -1
         ' The loop runs one step past FreqHigh. Around 14000 with ±1000 kHz and 20 kHz steps it
         ' covers 13000 to 15020, which is 102 points: the XstepMax+2 entries ImgPlot reads.
         While FreqNow <= FreqHigh + FreqStep * 1

@@ -142,6 +142,8 @@ Public Class Device
                     If d.Length >= 8 Then
                         Dim kHz = Bcd(d(6)) * 1000 + Bcd(d(5)) * 10 + Bcd(d(4)) \ 10
                         Dim r = Reading(kHz)
+                        ' The controller takes a moment to measure.
+                        Thread.Sleep(5)
                         Send(&HFE, &HFE, Program, Controller, &HAA, &H3, ToBcd(r Mod 100), ToBcd(r \ 100), d(7), &HFD)
                         said = "controller: reading at " & kHz & " kHz, seq " & d(7).ToString("X2") & ": " & r
                     End If

@@ -1,0 +1,122 @@
+Imports System.Reflection
+
+''' <summary>J4, J5, J8: the SWR sweep against the bus stand-in (resonance at 14100 kHz).</summary>
+Public Class SweepTests
+
+    ''' <summary>The reading requests among the frames: FE FE E1 E2 AA 03 ...</summary>
+    Private Shared Function Requests(frames As String()) As String()
+        Return frames.Where(Function(f) f.StartsWith("FEFEE1E2AA03")).ToArray()
+    End Function
+
+    Private Shared Function Request(kHz As Integer, seq As Integer) As String
+        Return "FEFEE1E2AA03" & ((kHz Mod 10) * 10).ToString("00") & ((kHz Mod 1000) \ 10).ToString("00") &
+               (kHz \ 1000).ToString("00") & seq.ToString("00") & "FD"
+    End Function
+
+    Private Shared Function Sweep(form As Form, centre As String) As String()
+        Member(form, "CenterFreqBox").Text = centre
+        Return Sent(Sub() Click(form, "SndButton"))
+    End Function
+
+    <Fact>
+    Public Sub StartSweepsAndPlotsTheReadings()
+        Dim form = Connected()
+        Try
+            Member(form, "CheckView").Checked = True
+            Dim frames = Sweep(form, "14100")
+            Assert.Equal(Enumerable.Range(0, 102).Select(Function(i) Request(13100 + 20 * i, i Mod 100)), Requests(frames))
+            Assert.Equal("FEFEE1E2AA02FD", frames.First())
+            Assert.Equal("FEFEE1E2AA01FD", frames.Last())
+            Assert.Equal((102, 102), (Member(form, "FMaxIdx"), Member(form, "RMaxIdx")))
+            Dim freqs = Member(form, "FreqVal"), readings = Member(form, "RetnVal")
+            Assert.Equal(Enumerable.Range(0, 102).Select(Function(i) 13100 + 20 * i), Enumerable.Range(0, 102).Select(Function(i) CInt(freqs(i))))
+            ' The stand-in's dip: 670 at 14100 kHz (index 50) and higher everywhere else.
+            Dim values = Enumerable.Range(0, 102).Select(Function(i) CInt(readings(i))).ToList()
+            Assert.Equal((670, 50), (values.Min(), values.IndexOf(670)))
+            Assert.Equal(101, values.Where(Function(v) v > 670 And v <= 1000).Count())
+            Assert.Equal({"13,100KHz", "14,100KHz", "15,100KHz", "(200KHz/Div)", "14,100"},
+                         {"LabelLowF", "LabelCenterF", "LabelHighF", "LabelDiv", "CenterFreqBox"}.Select(Function(n) Member(form, n).Text))
+            Assert.Contains("067050 ", Member(form, "RcvTextBox").Text)
+            Assert.NotNull(Member(form, "PictureBox1").Image)
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub AutoFTakesTheRadioFrequencyAsCentre()
+        Dim form = Connected()
+        Try
+            Member(form, "CheckAutoF").Checked = True
+            Dim frames = Sweep(form, "7000")
+            Assert.Equal({"FEFEE1E2AA02FD", "FEFE7AE203FD", Request(13075, 0)}, frames.Take(3))
+            Assert.Equal("14,075", Member(form, "CenterFreqBox").Text)
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub LeftClickOnTheGraphShowsThePoint()
+        Dim form = Connected()
+        Try
+            Sweep(form, "14100")
+            GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).
+                Invoke(Member(form, "PictureBox1"), {New MouseEventArgs(MouseButtons.Left, 1, 237, 100, 0)})
+            Assert.Equal("X=237   Y=100   xi =47   Freq=14040KHz ,  Ret= " & Member(form, "RetnVal")(47) & ")", Member(form, "Label10").Text)
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub StepsOutsideTheBandAreNotSentAndReadTop()
+        Dim form = Connected()
+        Try
+            Dim frames = Sweep(form, "2000")
+            ' 1000 to 1680 kHz lie below 1700: 35 of the 102 steps.
+            Assert.Equal(Request(1700, 35), Requests(frames).First())
+            Assert.Equal(67, Requests(frames).Length)
+            Assert.Equal((1000, 1000, 1000), (Member(form, "FreqVal")(0), Member(form, "RetnVal")(0), Member(form, "RetnVal")(34)))
+            Assert.Equal(102, Member(form, "RMaxIdx"))
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CentreKeepsDigitsAndFallsBackOutsideTheBand()
+        Dim form = Connected()
+        Try
+            Member(form, "CmbDivNumb").SelectedIndex = 0
+            Member(form, "CmbFreqWidth").SelectedIndex = 0
+            Assert.Equal(Request(14100 - 125, 0), Requests(Sweep(form, "14,1x00")).First())
+            Assert.Equal("14,100", Member(form, "CenterFreqBox").Text)
+            Assert.Equal(Request(14000 - 125, 0), Requests(Sweep(form, "99999")).First())
+            Assert.Equal("14,000", Member(form, "CenterFreqBox").Text)
+            Assert.Equal(Request(14000 - 125, 0), Requests(Sweep(form, "0")).First())
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BreakEndsTheSweepAndTheNextStartRunsInFull()
+        Dim form = Connected()
+        Dim timer As New Timer With {.Interval = 50}
+        Try
+            AddHandler timer.Tick, Sub()
+                                       timer.Stop()
+                                       Member(form, "CheckBreak").Checked = True
+                                   End Sub
+            timer.Start()
+            Assert.InRange(Requests(Sweep(form, "14100")).Length, 1, 101)
+            Assert.Equal(102, Requests(Sweep(form, "14100")).Length)
+            Assert.False(Member(form, "CheckBreak").Checked)
+        Finally
+            timer.Dispose()
+            form.Dispose()
+        End Try
+    End Sub
+
+End Class
