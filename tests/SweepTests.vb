@@ -20,103 +20,91 @@ Public Class SweepTests
 
     <Fact>
     Public Sub StartSweepsAndPlotsTheReadings()
-        Dim form = Connected()
-        Try
-            Member(form, "CheckView").Checked = True
-            Dim frames = Sweep(form, "14100")
-            Assert.Equal(Enumerable.Range(0, 102).Select(Function(i) Request(13100 + 20 * i, i Mod 100)), Requests(frames))
-            Assert.Equal("FEFEE1E2AA02FD", frames.First())
-            Assert.Equal("FEFEE1E2AA01FD", frames.Last())
-            Assert.Equal((102, 102), (Member(form, "FMaxIdx"), Member(form, "RMaxIdx")))
-            Dim freqs = Member(form, "FreqVal"), readings = Member(form, "RetnVal")
-            Assert.Equal(Enumerable.Range(0, 102).Select(Function(i) 13100 + 20 * i), Enumerable.Range(0, 102).Select(Function(i) CInt(freqs(i))))
-            ' The stand-in's dip: 670 at 14100 kHz (index 50) and higher everywhere else.
-            Dim values = Enumerable.Range(0, 102).Select(Function(i) CInt(readings(i))).ToList()
-            Assert.Equal((670, 50), (values.Min(), values.IndexOf(670)))
-            Assert.Equal(101, values.Where(Function(v) v > 670 And v <= 1000).Count())
-            Assert.Equal({"13,100KHz", "14,100KHz", "15,100KHz", "(200KHz/Div)", "14,100"},
-                         {"LabelLowF", "LabelCenterF", "LabelHighF", "LabelDiv", "CenterFreqBox"}.Select(Function(n) Member(form, n).Text))
-            Assert.Contains("067050 ", Member(form, "RcvTextBox").Text)
-            Assert.NotNull(Member(form, "PictureBox1").Image)
-        Finally
-            form.Dispose()
-        End Try
+        Connected(
+            Sub(form)
+                Member(form, "CheckView").Checked = True
+                Dim frames = Sweep(form, "14100")
+                Assert.Equal(Enumerable.Range(0, 102).Select(Function(i) Request(13100 + 20 * i, i Mod 100)), Requests(frames))
+                Assert.Equal("FEFEE1E2AA02FD", frames.First())
+                Assert.Equal("FEFEE1E2AA01FD", frames.Last())
+                Assert.Equal((102, 102), (Member(form, "FMaxIdx"), Member(form, "RMaxIdx")))
+                Dim freqs = Member(form, "FreqVal"), readings = Member(form, "RetnVal")
+                Assert.Equal(Enumerable.Range(0, 102).Select(Function(i) 13100 + 20 * i), Enumerable.Range(0, 102).Select(Function(i) CInt(freqs(i))))
+                ' The stand-in's dip: 670 at 14100 kHz (index 50) and higher everywhere else.
+                Dim values = Enumerable.Range(0, 102).Select(Function(i) CInt(readings(i))).ToList()
+                Assert.Equal((670, 50), (values.Min(), values.IndexOf(670)))
+                Assert.Equal(101, values.Where(Function(v) v > 670 And v <= 1000).Count())
+                Assert.Equal({"13,100KHz", "14,100KHz", "15,100KHz", "(200KHz/Div)", "14,100"},
+                             {"LabelLowF", "LabelCenterF", "LabelHighF", "LabelDiv", "CenterFreqBox"}.Select(Function(n) Member(form, n).Text))
+                Assert.Contains("067050 ", Member(form, "RcvTextBox").Text)
+                Assert.NotNull(Member(form, "PictureBox1").Image)
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub AutoFTakesTheRadioFrequencyAsCentre()
-        Dim form = Connected()
-        Try
-            Member(form, "CheckAutoF").Checked = True
-            Dim frames = Sweep(form, "7000")
-            Assert.Equal({"FEFEE1E2AA02FD", "FEFE7AE203FD", Request(13075, 0)}, frames.Take(3))
-            Assert.Equal("14,075", Member(form, "CenterFreqBox").Text)
-        Finally
-            form.Dispose()
-        End Try
+        Connected(
+            Sub(form)
+                Member(form, "CheckAutoF").Checked = True
+                Dim frames = Sweep(form, "7000")
+                Assert.Equal({"FEFEE1E2AA02FD", "FEFE7AE203FD", Request(13075, 0)}, frames.Take(3))
+                Assert.Equal("14,075", Member(form, "CenterFreqBox").Text)
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub LeftClickOnTheGraphShowsThePoint()
-        Dim form = Connected()
-        Try
-            Sweep(form, "14100")
-            GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).
-                Invoke(Member(form, "PictureBox1"), {New MouseEventArgs(MouseButtons.Left, 1, 237, 100, 0)})
-            Assert.Equal("X=237   Y=100   xi =47   Freq=14040KHz ,  Ret= " & Member(form, "RetnVal")(47) & ")", Member(form, "Label10").Text)
-        Finally
-            form.Dispose()
-        End Try
+        Connected(
+            Sub(form)
+                Sweep(form, "14100")
+                GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).
+                    Invoke(Member(form, "PictureBox1"), {New MouseEventArgs(MouseButtons.Left, 1, 237, 100, 0)})
+                Assert.Equal("X=237   Y=100   xi =47   Freq=14040KHz ,  Ret= " & Member(form, "RetnVal")(47) & ")", Member(form, "Label10").Text)
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub StepsOutsideTheBandAreNotSentAndReadTop()
-        Dim form = Connected()
-        Try
-            Dim frames = Sweep(form, "2000")
-            ' 1000 to 1680 kHz lie below 1700: 35 of the 102 steps.
-            Assert.Equal(Request(1700, 35), Requests(frames).First())
-            Assert.Equal(67, Requests(frames).Length)
-            Assert.Equal((1000, 1000, 1000), (Member(form, "FreqVal")(0), Member(form, "RetnVal")(0), Member(form, "RetnVal")(34)))
-            Assert.Equal(102, Member(form, "RMaxIdx"))
-        Finally
-            form.Dispose()
-        End Try
+        Connected(
+            Sub(form)
+                Dim frames = Sweep(form, "2000")
+                ' 1000 to 1680 kHz lie below 1700: 35 of the 102 steps.
+                Assert.Equal(Request(1700, 35), Requests(frames).First())
+                Assert.Equal(67, Requests(frames).Length)
+                Assert.Equal((1000, 1000, 1000), (Member(form, "FreqVal")(0), Member(form, "RetnVal")(0), Member(form, "RetnVal")(34)))
+                Assert.Equal(102, Member(form, "RMaxIdx"))
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub CentreKeepsDigitsAndFallsBackOutsideTheBand()
-        Dim form = Connected()
-        Try
-            Member(form, "CmbDivNumb").SelectedIndex = 0
-            Member(form, "CmbFreqWidth").SelectedIndex = 0
-            Assert.Equal(Request(14100 - 125, 0), Requests(Sweep(form, "14,1x00")).First())
-            Assert.Equal("14,100", Member(form, "CenterFreqBox").Text)
-            Assert.Equal(Request(14000 - 125, 0), Requests(Sweep(form, "99999")).First())
-            Assert.Equal("14,000", Member(form, "CenterFreqBox").Text)
-            Assert.Equal(Request(14000 - 125, 0), Requests(Sweep(form, "0")).First())
-        Finally
-            form.Dispose()
-        End Try
+        Connected(
+            Sub(form)
+                Member(form, "CmbDivNumb").SelectedIndex = 0
+                Member(form, "CmbFreqWidth").SelectedIndex = 0
+                Assert.Equal(Request(14100 - 125, 0), Requests(Sweep(form, "14,1x00")).First())
+                Assert.Equal("14,100", Member(form, "CenterFreqBox").Text)
+                Assert.Equal(Request(14000 - 125, 0), Requests(Sweep(form, "99999")).First())
+                Assert.Equal("14,000", Member(form, "CenterFreqBox").Text)
+                Assert.Equal(Request(14000 - 125, 0), Requests(Sweep(form, "0")).First())
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub BreakEndsTheSweepAndTheNextStartRunsInFull()
-        Dim form = Connected()
-        Dim timer As New Timer With {.Interval = 50}
-        Try
-            AddHandler timer.Tick, Sub()
-                                       timer.Stop()
-                                       Member(form, "CheckBreak").Checked = True
-                                   End Sub
-            timer.Start()
-            Assert.InRange(Requests(Sweep(form, "14100")).Length, 1, 101)
-            Assert.Equal(102, Requests(Sweep(form, "14100")).Length)
-            Assert.False(Member(form, "CheckBreak").Checked)
-        Finally
-            timer.Dispose()
-            form.Dispose()
-        End Try
+        Connected(
+            Sub(form)
+                Dim timer As New Timer With {.Interval = 50}
+                AddHandler timer.Tick, Sub()
+                                           timer.Stop()
+                                           Member(form, "CheckBreak").Checked = True
+                                       End Sub
+                timer.Start()
+                Assert.InRange(Requests(Sweep(form, "14100")).Length, 1, 101)
+                Assert.Equal(102, Requests(Sweep(form, "14100")).Length)
+                Assert.False(Member(form, "CheckBreak").Checked)
+                timer.Dispose()
+            End Sub)
     End Sub
 
 End Class

@@ -39,12 +39,16 @@ Public Module Window
         Return form
     End Function
 
-    ''' <summary>Opens the window with the bus stand-in's link as its port, and connects.</summary>
-    Public Function Connected(Optional ini As String = "") As ANTcont.Form1
-        Dim form = Open("[ComPort]" & vbCrLf & "PortName=/dev/ttyUSB0" & vbCrLf & ini)
-        Click(form, "ConnectButton")
-        Return form
-    End Function
+    ''' <summary>Runs the steps on the window connected to the bus stand-in, then closes it.</summary>
+    Public Sub Connected(steps As Action(Of ANTcont.Form1))
+        Dim form = Open("[ComPort]" & vbCrLf & "PortName=/dev/ttyUSB0" & vbCrLf)
+        Try
+            Click(form, "ConnectButton")
+            steps(form)
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
 
     ''' <summary>A control or field of the form, by its name in the code.</summary>
     Public Function Member(form As Form, name As String) As Object
