@@ -3,6 +3,13 @@ Imports System.IO
 ''' <summary>J1 and J2: the window restores and saves its settings in ANTcont.ini.</summary>
 Public Class SettingsTests
 
+    Private Shared ReadOnly Boxes As String() = {"cmbBaudRate", "CmbFreqWidth", "CmbDivNumb",
+        "RadioAdr", "MyAdr", "ContAdr", "ContCmd", "SmCmd", "SmAdr"}
+
+    Private Shared Function Texts(form As Form, names As String()) As String()
+        Return names.Select(Function(n) CStr(Member(form, n).Text)).ToArray()
+    End Function
+
     <Fact>
     Public Sub StartRestoresSavedSettings()
         Dim form = Open("[ComPort]" & vbCrLf & "Speed=19200" & vbCrLf &
@@ -12,16 +19,10 @@ Public Class SettingsTests
                         "[Ci-V_AdrCmd]" & vbCrLf & "RadioAdr=94" & vbCrLf & "My_Adr=E0" & vbCrLf &
                         "ContAdr=D1" & vbCrLf & "ContCmd=BA" & vbCrLf & "SmCmd=BB" & vbCrLf & "SmAdr=D3" & vbCrLf)
         Try
-            Assert.Equal("19200bps", Member(form, "cmbBaudRate").Text)
-            Assert.Equal("±250KHz", Member(form, "CmbFreqWidth").Text)
-            Assert.Equal("50", Member(form, "CmbDivNumb").Text)
-            Assert.Equal("7030", Member(form, "CenterFreqBox").Text)
+            Assert.Equal({"19200bps", "±250KHz", "50", "94", "E0", "D1", "BA", "BB", "D3", "7030", "218", "300"},
+                         Texts(form, Boxes.Concat({"CenterFreqBox", "SmPosiBox", "SmMoveBox"}).ToArray()))
             Assert.True(Member(form, "CheckAutoF").Checked)
             Assert.True(Member(form, "CheckView").Checked)
-            Assert.Equal("218", Member(form, "SmPosiBox").Text)
-            Assert.Equal("300", Member(form, "SmMoveBox").Text)
-            Assert.Equal({"94", "E0", "D1", "BA", "BB", "D3"},
-                         {"RadioAdr", "MyAdr", "ContAdr", "ContCmd", "SmCmd", "SmAdr"}.Select(Function(n) Member(form, n).Text).ToArray())
         Finally
             form.Dispose()
         End Try
@@ -31,11 +32,7 @@ Public Class SettingsTests
     Public Sub StartWithoutIniFallsBackToDefaults()
         Dim form = Open(Nothing)
         Try
-            Assert.Equal("9600bps", Member(form, "cmbBaudRate").Text)
-            Assert.Equal("±1000KHz", Member(form, "CmbFreqWidth").Text)
-            Assert.Equal("100", Member(form, "CmbDivNumb").Text)
-            Assert.Equal({"7A", "E2", "E1", "AA", "AB", "E3"},
-                         {"RadioAdr", "MyAdr", "ContAdr", "ContCmd", "SmCmd", "SmAdr"}.Select(Function(n) Member(form, n).Text).ToArray())
+            Assert.Equal({"9600bps", "±1000KHz", "100", "7A", "E2", "E1", "AA", "AB", "E3"}, Texts(form, Boxes))
         Finally
             form.Dispose()
         End Try
