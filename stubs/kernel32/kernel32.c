@@ -85,9 +85,9 @@ int GetPrivateProfileString(const char *app, const char *key, const char *def, c
                             int size, const char *file)
 {
     char path[4096], *line, *lend;
-    const char *value = def ? def : "", *vend = value + strlen(value);
+    const char *value, *vend;
     char *text = load(file, path);
-    if (text && !find(text, app, key, &line, &lend, &value, &vend)) {
+    if (!text || !find(text, app, key, &line, &lend, &value, &vend)) {
         value = def ? def : "";
         vend = value + strlen(value);
     }
