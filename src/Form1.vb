@@ -7,7 +7,7 @@ Public Class Form1
     ''' Read takes at most 1000 bytes, within the 1025 bytes here.
     ''' </summary>
     Private RxBuf(1024) As Byte
-    Private FreqLow, FreqHigh, FreqStep, FreqWidth, FreqNow, FreqVFO As Integer
+    Private FreqLow, FreqHigh, FreqWidth, FreqVFO As Integer, FreqStep, FreqNow As Double
     Private VfoNow(4) As Byte
     Private TxBuf(256) As Byte
     Private rxbyte As Byte
@@ -21,7 +21,7 @@ Public Class Form1
     ''' Received bytes as hex text, kept across DataReceived calls until an FD completes a frame.
     ''' </summary>
     Private CEdata As String = ""
-    Private XstepMax As Integer
+    Private XstepMax As Integer = 100
     Private ViewOn As Integer = 0
     Private psizex As Integer = 500
     Private psizey As Integer = 400
@@ -348,8 +348,8 @@ ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
 
         FreqLow = FreqCenter - FreqWidth
         FreqHigh = FreqCenter + FreqWidth
-        ' "/" yields a Double that is rounded to even on assignment. ±1000 kHz over 100 divisions
-        ' gives 20 kHz, but ±125 kHz over 100 divisions gives 2.5, which is stored as 2.
+        ' The step is kept exact: ±1000 kHz over 100 divisions gives 20 kHz, ±125 kHz over 100
+        ' divisions gives 2.5. Each request carries the step's frequency rounded to a whole kHz.
         FreqStep = (FreqWidth * 2) / XstepMax
         ' The grid has ten vertical divisions across 2*FreqWidth, so one division is FreqWidth/5
         ' kHz; ±1000 kHz shows 200 kHz/Div.
@@ -1065,12 +1065,11 @@ ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
         If e.Button = Windows.Forms.MouseButtons.Left Then
             x = e.X
             y = e.Y
-            ' XstepMax is fixed at 100 here, and SndButton sets it again before every plot.
-            XstepMax = 100
             If x <= 0 Then
                 xi = 0
             Else
-                ' At 5 pixels per point, x = 237 selects index 47.
+                ' XstepMax is the last sweep's division count, 100 before any sweep. At 5 pixels
+                ' per point, x = 237 selects index 47.
                 xi = x \ (500 / XstepMax)
             End If
             Label10.Text = "X=" & CStr(x) & "   Y=" & CStr(y) & "   xi =" & CStr(xi) & "   Freq=" & FreqVal(xi) & "KHz ,  Ret= " & RetnVal(xi) & ")"

@@ -52,14 +52,40 @@ Public Class SweepTests
             End Sub)
     End Sub
 
-    <Fact>
-    Public Sub LeftClickOnTheGraphShowsThePoint()
+    <Theory>
+    <InlineData(True, 3, 1, 47, "14040")>
+    <InlineData(True, 1, 0, 23, "14080")>
+    <InlineData(False, 1, 0, 47, "")>
+    Public Sub LeftClickOnTheGraphShowsThePoint(swept As Boolean, width As Integer, divisions As Integer, xi As Integer, kHz As String)
         Connected(
             Sub(form)
-                Sweep(form, "14100")
+                Member(form, "CmbFreqWidth").SelectedIndex = width
+                Member(form, "CmbDivNumb").SelectedIndex = divisions
+                If swept Then
+                    Sweep(form, "14100")
+                End If
                 GetType(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic Or BindingFlags.Instance).
                     Invoke(Member(form, "PictureBox1"), {New MouseEventArgs(MouseButtons.Left, 1, 237, 100, 0)})
-                Assert.Equal("X=237   Y=100   xi =47   Freq=14040KHz ,  Ret= " & Member(form, "RetnVal")(47) & ")", Member(form, "Label10").Text)
+                Assert.Equal("X=237   Y=100   xi =" & xi & "   Freq=" & kHz & "KHz ,  Ret= " & Member(form, "RetnVal")(xi) & ")", Member(form, "Label10").Text)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub HalfKiloHertzStepsSweepToTheHighEnd()
+        Connected(
+            Sub(form)
+                ' ±125 kHz over 500 divisions steps 0.5 kHz. The timer breaks a sweep that never advances.
+                Member(form, "CmbFreqWidth").SelectedIndex = 0
+                Member(form, "CmbDivNumb").SelectedIndex = 4
+                Dim timer As New Timer With {.Interval = 30000}
+                AddHandler timer.Tick, Sub() Member(form, "CheckBreak").Checked = True
+                timer.Start()
+                Dim kHz = Requests(Sweep(form, "14100")).Select(Function(f) CInt(f.Substring(16, 2)) * 1000 + CInt(f.Substring(14, 2)) * 10 + CInt(f.Substring(12, 2)) \ 10).ToList()
+                timer.Dispose()
+                Assert.Equal(502, kHz.Count)
+                Assert.Equal((13975, 14225.5), (kHz.First(), CDbl(Member(form, "FreqVal")(501))))
+                Assert.InRange(kHz.Last(), 14225, 14226)
+                Assert.Equal(kHz.OrderBy(Function(k) k), kHz)
             End Sub)
     End Sub
 
@@ -71,7 +97,7 @@ Public Class SweepTests
                 ' 1000 to 1680 kHz lie below 1700: 35 of the 102 steps.
                 Assert.Equal(Request(1700, 35), Requests(frames).First())
                 Assert.Equal(67, Requests(frames).Length)
-                Assert.Equal((1000, 1000, 1000), (Member(form, "FreqVal")(0), Member(form, "RetnVal")(0), Member(form, "RetnVal")(34)))
+                Assert.Equal((1000, 1000, 1000), (CInt(Member(form, "FreqVal")(0)), Member(form, "RetnVal")(0), Member(form, "RetnVal")(34)))
                 Assert.Equal(102, Member(form, "RMaxIdx"))
             End Sub)
     End Sub
