@@ -334,9 +334,9 @@ ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
                 CBuf += ch
             End If
         Next
-        FreqCenter = Integer.Parse(CBuf)
-        ' A centre outside 1700 to 60000 kHz, including the 0 read on a first run, falls back to
-        ' 14000.
+        Integer.TryParse(CBuf, FreqCenter)
+        ' A centre outside 1700 to 60000 kHz, including the 0 read on a first run or left by an
+        ' empty box, falls back to 14000.
         If FreqCenter < LowerLimitFreq Or FreqCenter > UpperLimitFreq Then
             FreqCenter = 14000
         End If
@@ -478,7 +478,7 @@ ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
             Exit Sub
         End If
         '----------------
-        AdrSet()
+        Invoke(New MethodInvoker(AddressOf AdrSet))
 
         ' Sd0_Sm1 selects which frame layout to expect. Each sending routine sets it before
         ' writing, so the reply is parsed with the matching layout.
@@ -1387,7 +1387,7 @@ ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
                 CBuf += ch
             End If
         Next
-        Sm_MoveVal = Integer.Parse(CBuf)
+        Integer.TryParse(CBuf, Sm_MoveVal)
         If Sm_MoveVal < 0 Then
             Sm_MoveVal = 0
         End If
@@ -1451,7 +1451,7 @@ ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
                 CBuf += ch
             End If
         Next
-        Sm_MoveValE = Integer.Parse(CBuf)
+        Integer.TryParse(CBuf, Sm_MoveValE)
         Sm_MoveValE = Sm_MoveValE + 10
         If Sm_MoveValE < 0 Then
             Sm_MoveValE = 0
@@ -1511,7 +1511,7 @@ ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
                 CBuf += ch
             End If
         Next
-        Sm_MoveValE = Integer.Parse(CBuf)
+        Integer.TryParse(CBuf, Sm_MoveValE)
         ' A position of 5 minus 10 is clamped to 0.
         Sm_MoveValE = Sm_MoveValE - 10
         If Sm_MoveValE < 0 Then

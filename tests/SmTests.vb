@@ -56,6 +56,11 @@ Public Class SmTests
                 Member(form, "SmPosiBox").Text = "5"
                 Assert.Equal({"FEFEE3E2AB06000000FD"}, Sent(Sub() Click(form, "Sm10dwBtn")))
                 Assert.Equal((0, "0"), (Bus.Position, Member(form, "SmPosiBox").Text))
+                Member(form, "SmPosiBox").Text = ""
+                Assert.Equal({"FEFEE3E2AB06100000FD"}, Sent(Sub() Click(form, "Sm10upBtn")))
+                Member(form, "SmMoveBox").Text = ""
+                Assert.Equal({"FEFEE3E2AB06000000FD"}, Sent(Sub() Click(form, "SmMoveBtn")))
+                Assert.Equal("0", Member(form, "SmMoveBox").Text)
             End Sub)
     End Sub
 

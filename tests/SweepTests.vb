@@ -113,7 +113,33 @@ Public Class SweepTests
                 Assert.Equal(Request(14000 - 125, 0), Requests(Sweep(form, "99999")).First())
                 Assert.Equal("14,000", Member(form, "CenterFreqBox").Text)
                 Assert.Equal(Request(14000 - 125, 0), Requests(Sweep(form, "0")).First())
+                Assert.Equal(Request(14000 - 125, 0), Requests(Sweep(form, "")).First())
             End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' An address typed during a sweep is rewritten on the window's thread, as a debugger's
+    ''' cross-thread check demands, so no reading is lost and the address is kept.
+    ''' </summary>
+    <Fact>
+    Public Sub AddressTypedDuringASweepIsKept()
+        Control.CheckForIllegalCrossThreadCalls = True
+        Try
+            Connected(
+                Sub(form)
+                    Dim timer As New Timer With {.Interval = 50}
+                    AddHandler timer.Tick, Sub()
+                                               timer.Stop()
+                                               Member(form, "ContAdr").Text = "e1"
+                                           End Sub
+                    timer.Start()
+                    Assert.Equal(102, Requests(Sweep(form, "14100")).Length)
+                    Assert.Equal(("E1", 102), (Member(form, "ContAdr").Text, Member(form, "RMaxIdx")))
+                    timer.Dispose()
+                End Sub)
+        Finally
+            Control.CheckForIllegalCrossThreadCalls = False
+        End Try
     End Sub
 
     <Fact>
