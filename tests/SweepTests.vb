@@ -18,6 +18,17 @@ Public Class SweepTests
         Return Sent(Sub() Click(form, "SndButton"))
     End Function
 
+    ''' <summary>Runs the step once, the given milliseconds from now, while a sweep pumps messages.</summary>
+    Private Shared Function After(milliseconds As Integer, [step] As Action) As Timer
+        Dim timer As New Timer With {.Interval = milliseconds}
+        AddHandler timer.Tick, Sub()
+                                   timer.Stop()
+                                   [step]()
+                               End Sub
+        timer.Start()
+        Return timer
+    End Function
+
     <Fact>
     Public Sub StartSweepsAndPlotsTheReadings()
         Connected(
@@ -77,9 +88,7 @@ Public Class SweepTests
                 ' ±125 kHz over 500 divisions steps 0.5 kHz. The timer breaks a sweep that never advances.
                 Member(form, "CmbFreqWidth").SelectedIndex = 0
                 Member(form, "CmbDivNumb").SelectedIndex = 4
-                Dim timer As New Timer With {.Interval = 30000}
-                AddHandler timer.Tick, Sub() Member(form, "CheckBreak").Checked = True
-                timer.Start()
+                Dim timer = After(30000, Sub() Member(form, "CheckBreak").Checked = True)
                 Dim kHz = Requests(Sweep(form, "14100")).Select(Function(f) CInt(f.Substring(16, 2)) * 1000 + CInt(f.Substring(14, 2)) * 10 + CInt(f.Substring(12, 2)) \ 10).ToList()
                 timer.Dispose()
                 Assert.Equal(502, kHz.Count)
@@ -127,12 +136,7 @@ Public Class SweepTests
         Try
             Connected(
                 Sub(form)
-                    Dim timer As New Timer With {.Interval = 50}
-                    AddHandler timer.Tick, Sub()
-                                               timer.Stop()
-                                               Member(form, "ContAdr").Text = "e1"
-                                           End Sub
-                    timer.Start()
+                    Dim timer = After(50, Sub() Member(form, "ContAdr").Text = "e1")
                     Assert.Equal(102, Requests(Sweep(form, "14100")).Length)
                     Assert.Equal(("E1", 102), (Member(form, "ContAdr").Text, Member(form, "RMaxIdx")))
                     timer.Dispose()
@@ -146,12 +150,7 @@ Public Class SweepTests
     Public Sub BreakEndsTheSweepAndTheNextStartRunsInFull()
         Connected(
             Sub(form)
-                Dim timer As New Timer With {.Interval = 50}
-                AddHandler timer.Tick, Sub()
-                                           timer.Stop()
-                                           Member(form, "CheckBreak").Checked = True
-                                       End Sub
-                timer.Start()
+                Dim timer = After(50, Sub() Member(form, "CheckBreak").Checked = True)
                 Assert.InRange(Requests(Sweep(form, "14100")).Length, 1, 101)
                 Assert.Equal(102, Requests(Sweep(form, "14100")).Length)
                 Assert.False(Member(form, "CheckBreak").Checked)
