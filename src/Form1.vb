@@ -78,7 +78,7 @@ ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
     Private comName As String
     Private comRate As Integer
     Private fWidthKHz As Integer
-    Private DivNuber As Integer
+    Private DivNumber As Integer
     Private FreqCenter As Integer
     Private isAutoF As Integer
     Private isView As Integer
@@ -90,10 +90,10 @@ ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim myWork As String
-        Dim bRate As BuadRateItem
+        Dim bRate As BaudRateItem
         Dim cm As Integer
         Dim fNew As FreqWidthItem
-        Dim vNew As ViewCivNumbItem
+        Dim vNew As ViewDivNumbItem
 
         'INIファイル取得
         iniFileName = "ANTcont.ini"
@@ -129,19 +129,19 @@ ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
         Next
         'ボーレートのコンボボックス項目名を設定上で保持値を復元
         cmbBaudRate.Items.Clear()
-        bRate = New BuadRateItem
+        bRate = New BaudRateItem
         bRate.NAME = "4800bps"
         bRate.BAUDRATE = 4800
         cmbBaudRate.Items.Add(bRate)
-        bRate = New BuadRateItem
+        bRate = New BaudRateItem
         bRate.NAME = "9600bps"
         bRate.BAUDRATE = 9600
         cmbBaudRate.Items.Add(bRate)
-        bRate = New BuadRateItem
+        bRate = New BaudRateItem
         bRate.NAME = "19200bps"
         bRate.BAUDRATE = 19200
         cmbBaudRate.Items.Add(bRate)
-        bRate = New BuadRateItem
+        bRate = New BaudRateItem
         bRate.NAME = "115.2Kbps"
         bRate.BAUDRATE = 115200
         cmbBaudRate.Items.Add(bRate)
@@ -211,28 +211,28 @@ ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
         End Select
 
         'Div数のコンボボックス項目名の設定、ここもiniで記憶を復元
-        vNew = New ViewCivNumbItem
+        vNew = New ViewDivNumbItem
         vNew.NAME = "50"
         vNew.VIEWDIVNUMB = 50
         CmbDivNumb.Items.Add(vNew)
-        vNew = New ViewCivNumbItem
+        vNew = New ViewDivNumbItem
         vNew.NAME = "100"
         vNew.VIEWDIVNUMB = 100
         CmbDivNumb.Items.Add(vNew)
-        vNew = New ViewCivNumbItem
+        vNew = New ViewDivNumbItem
         vNew.NAME = "125"
         vNew.VIEWDIVNUMB = 125
         CmbDivNumb.Items.Add(vNew)
-        vNew = New ViewCivNumbItem
+        vNew = New ViewDivNumbItem
         vNew.NAME = "250"
         vNew.VIEWDIVNUMB = 250
         CmbDivNumb.Items.Add(vNew)
-        vNew = New ViewCivNumbItem
+        vNew = New ViewDivNumbItem
         vNew.NAME = "500"
         vNew.VIEWDIVNUMB = 500
         CmbDivNumb.Items.Add(vNew)
         'コンボボックスの選択状態を設定
-        Select Case DivNuber
+        Select Case DivNumber
             Case 50
                 CmbDivNumb.SelectedIndex = 0
             Case 100
@@ -290,7 +290,7 @@ ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
             Sd0_Sm1 = 0
             '選択されたシリアルポートを取得する 
             SerialPort1.PortName = cmbPortName.SelectedItem.ToString()
-            Dim bRate As BuadRateItem = CType(cmbBaudRate.SelectedItem, BuadRateItem)
+            Dim bRate As BaudRateItem = CType(cmbBaudRate.SelectedItem, BaudRateItem)
             SerialPort1.BaudRate = bRate.BAUDRATE
             SerialPort1.DataBits = 8
             SerialPort1.Parity = Parity.None
@@ -325,7 +325,7 @@ ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
         Dim ch As Char
         Dim CBuf As String
         Dim StnNo, StxNo, DivNo, ExiNo, i As Integer
-        Dim ViewDiv As ViewCivNumbItem
+        Dim ViewDiv As ViewDivNumbItem
         Dim w As FreqWidthItem
         CBuf = ""
         ' Keep digits only, so "14,075" as written back below parses again as 14075.
@@ -343,7 +343,7 @@ ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
         CenterFreqBox.Text = FreqCenter.ToString("#,0")
         w = CType(CmbFreqWidth.SelectedItem, FreqWidthItem)
         FreqWidth = w.FREQWIDTH
-        ViewDiv = CType(CmbDivNumb.SelectedItem, ViewCivNumbItem)
+        ViewDiv = CType(CmbDivNumb.SelectedItem, ViewDivNumbItem)
         XstepMax = ViewDiv.VIEWDIVNUMB
 
         FreqLow = FreqCenter - FreqWidth
@@ -1103,7 +1103,7 @@ ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
         '周波数幅
         fWidthKHz = GetPrivateProfileInt("Analysis", "Width(KHz)", 0, iniFileName)
         'Div.Number
-        DivNuber = GetPrivateProfileInt("Analysis", "Div.Number", 0, iniFileName)
+        DivNumber = GetPrivateProfileInt("Analysis", "Div.Number", 0, iniFileName)
         'Center
         FreqCenter = GetPrivateProfileInt("Analysis", "CenterFreq(KHz)", 0, iniFileName)
         'isAuto
@@ -1154,13 +1154,13 @@ ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
         If cmbPortName.SelectedItem IsNot Nothing Then
             Rst = WritePrivateProfileString("ComPort", "PortName", cmbPortName.SelectedItem.ToString(), iniFileName)
         End If
-        Dim bRate As BuadRateItem = CType(cmbBaudRate.SelectedItem, BuadRateItem)
+        Dim bRate As BaudRateItem = CType(cmbBaudRate.SelectedItem, BaudRateItem)
         Rst = WritePrivateProfileString("ComPort", "Speed", bRate.BAUDRATE, iniFileName)
         '周波数幅
         Dim w As FreqWidthItem = CType(CmbFreqWidth.SelectedItem, FreqWidthItem)
         Rst = WritePrivateProfileString("Analysis", "Width(KHz)", w.FREQWIDTH, iniFileName)
         'DivNumber
-        Dim v As ViewCivNumbItem = CType(CmbDivNumb.SelectedItem, ViewCivNumbItem)
+        Dim v As ViewDivNumbItem = CType(CmbDivNumb.SelectedItem, ViewDivNumbItem)
         Rst = WritePrivateProfileString("Analysis", "Div.Number", v.VIEWDIVNUMB, iniFileName)
         'Center
         Rst = WritePrivateProfileString("Analysis", "CenterFreq(KHz)", FreqCenter, iniFileName)
@@ -1559,7 +1559,7 @@ ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
     ''' <summary>
     ''' Combo entry carrying a rate; ToString returns NAME, which the ComboBox displays.
     ''' </summary>
-    Private Class BuadRateItem
+    Private Class BaudRateItem
 
         Private m_name As String
         Private m_value As Integer
@@ -1635,7 +1635,7 @@ ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
     ''' <summary>
     ''' Combo entry carrying the division count; ToString returns NAME for display.
     ''' </summary>
-    Private Class ViewCivNumbItem
+    Private Class ViewDivNumbItem
 
         Private m_name As String
         Private m_value As Integer
