@@ -455,7 +455,7 @@ ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
     Private Sub SerialPort1_DataReceived(ByVal sender As Object, ByVal e As System.IO.Ports.SerialDataReceivedEventArgs) Handles SerialPort1.DataReceived
         Dim HxFstr1, HxFstr2, HxFstr3 As String
         Dim linStart, linAutoF, linCmdEnd, linRetnEnd, linCmpEnd, realLen As Integer
-        Dim RetStr, RetTxtFreq, HxFstr5, HxFstr4, HxFstrNo, RetTxtPosi As String
+        Dim RetStr, RetTxtFreq, HxFstr4, RetTxtPosi As String
         Dim PosiVal As Integer
         RetStr = ""
         RetTxtFreq = ""
@@ -468,9 +468,7 @@ ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
         HxFstr2 = "FEFE"
         linCmpEnd = 0
         HxFstr3 = "FEFE"
-        HxFstrNo = 0
         PosiVal = 0
-        HxFstr5 = ""
         HxFstr4 = ""
         RetTxtPosi = ""
 
@@ -636,14 +634,14 @@ ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
     '  RtnSerialData Cleary
     Private Sub RcvDataToCenterFreqBox(ByVal Freqdata As String)
         If Not IsNothing(Freqdata) Then
-            CenterFreqBox.Text = Freqdata.ToString()
+            CenterFreqBox.Text = Freqdata
         End If
     End Sub
 
     '  RtnSerialData Cleary
     Private Sub RcvDataToSmPosiBox(ByVal RetTxtPosi As String)
         If Not IsNothing(RetTxtPosi) Then
-            SmPosiBox.Text = RetTxtPosi.ToString()
+            SmPosiBox.Text = RetTxtPosi
         End If
     End Sub
     Private Sub SetBackColor()
@@ -842,13 +840,11 @@ ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
     Private Sub ImgPlot()
         Dim bm As New Bitmap(500, 400)
         Dim g As Graphics = Graphics.FromImage(bm)
-        Dim i, pwidth, pheight As Integer
+        Dim i As Integer
         Dim pen1 As Pen = New Pen(Color.Red, 3.0F)
         Dim x0, y0, x1, y1, divx, divy, xs0, ys0, xs1, ys1 As Integer
 
         i = 0
-        pwidth = 500
-        pheight = 400
         x0 = 0
         y0 = 0
         divx = 0
@@ -1143,7 +1139,7 @@ ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
 
         Dim Rst As Integer
         'フォームの位置と大きさを記録します
-        Rst = WritePrivateProfileString("Form1Text", "Text", Me.Text.ToString(), iniFileName)
+        Rst = WritePrivateProfileString("Form1Text", "Text", Me.Text, iniFileName)
         ' Integer arguments become decimal text for the String parameter, which
         ' GetPrivateProfileInt reads back.
         Rst = WritePrivateProfileString("Form1Point", "Xpos", Me.Location.X, iniFileName)
