@@ -1066,7 +1066,7 @@ ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
             Else
                 ' XstepMax is the last sweep's division count, 100 before any sweep. At 5 pixels
                 ' per point, x = 237 selects index 47.
-                xi = x \ (500 / XstepMax)
+                xi = x \ (psizex / XstepMax)
             End If
             Label10.Text = "X=" & CStr(x) & "   Y=" & CStr(y) & "   xi =" & CStr(xi) & "   Freq=" & FreqVal(xi) & "KHz ,  Ret= " & RetnVal(xi) & ")"
         End If
